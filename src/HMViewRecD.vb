@@ -243,11 +243,11 @@ Public Class HMViewRecD
         With DataGridView1
             .ReadOnly = True
             .Columns("rowid").Width = 40
-            .Columns("VisitDate").Width = 80
-            .Columns("ReceiptNo").Width = 100
-            .Columns("MRNo").Width = 100
-            .Columns("PatientName").Width = 100
-            .Columns("Consultant").Width = 100
+            .Columns("visitdate").Width = 80
+            .Columns("receiptno").Width = 100
+            .Columns("mrno").Width = 100
+            .Columns("patientname").Width = 100
+            .Columns("consultant").Width = 100
             ' Columns from index 6 onward are treated as amounts. The columns before them keep the
             ' widths set above.
             For i As Integer = 6 To DataGridView1.Columns.Count - 1
@@ -349,7 +349,7 @@ Public Class HMViewRecD
         Dim dTable As DataTable
         Dim dtTran As DataTable
 
-        Dim html As New Text.StringBuilder()
+        Dim html As New System.Text.StringBuilder()
         'HTML Header
         html.Append("<html xmlns='http://www.w3.org/1999/xhtml'>")
         html.Append("<head>")
