@@ -15,7 +15,7 @@ Public Class HMViewRecDTests
         sStartupPath = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(IO.Path.Combine(sStartupPath, "parameters"))
         dsnCompType = "PostgreSQL"
-        dsnCompStr = If(Environ("HMDSN"), "")
+        dsnCompStr = Environ("HMDSN")
         If dsnCompStr = "" Then dsnCompStr = "Host=127.0.0.1;Port=55432;Username=postgres;Database=postgres"
         Exec("truncate hmconsultants, hmservices, HMRecMast, hmrectran")
         frm = New HMViewRecD
