@@ -19,6 +19,7 @@ Public Class HMViewRecD
     Dim AlowDel As Boolean
     Dim AlowPrnt As Boolean
     Dim dtTable As DataTable
+    Dim mmrno, mdrname, mstaffshift As String
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
         ' The key comes from WParam, which carries no modifier bits. So Shift+Enter is treated the
@@ -100,6 +101,9 @@ Public Class HMViewRecD
     Private Sub cmdShowReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdShowReport.Click
         mdatefm = datefm.Value
         mdateto = dateto.Value
+        mmrno = mrno.Text
+        mdrname = drname.Text
+        mstaffshift = staffshift.Text
 
         On Error Resume Next
         ' The chosen range is saved for the next Load. Errors are skipped, so a missing parameters
@@ -234,7 +238,8 @@ Public Class HMViewRecD
 
         On Error Resume Next
         ' Totals come from the grouped rows. On an empty result the sum is DBNull, the error is
-        ' skipped, and the box keeps its earlier text.
+        ' skipped, and the box is left empty.
+        tdues.Text = "" : tcoll.Text = "" : tbalance.Text = ""
         tdues.Text = dtTable.Compute("sum(DueAfterDiscount)", "")
         tcoll.Text = dtTable.Compute("sum(TotalCollection)", "")
         tbalance.Text = dtTable.Compute("sum(balance)", "")
@@ -367,7 +372,7 @@ Public Class HMViewRecD
         'heading
         html.Append("<center><h1>" & sCompName & "</center></h1>")
         html.Append("<center><h3>" & Me.Text & "</center></h3>")
-        html.Append("<center><h3>" & "For the period : " & Format(datefm.Value, sDtFormatMMM) & " - " & Format(dateto.Value, sDtFormatMMM) & "</center></h3>")
+        html.Append("<center><h3>" & "For the period : " & Format(mdatefm, sDtFormatMMM) & " - " & Format(mdateto, sDtFormatMMM) & "</center></h3>")
         html.Append("<br />")
         html.Append("<p class='ex1'>")
         html.Append("<table width='100%' align='center' border='1px' cellpadding='5' cellspacing='0' ")
@@ -448,19 +453,18 @@ Public Class HMViewRecD
         mQuery += "(isnull(a.Remainingamount,0)) as Balance  "
         mQuery += "from HMRecMast a "
         mQuery += "where (a.iscancel is null or a.iscancel<=0) and "
-        ' The totals filter on mdatefm/mdateto as set by the last Show and on the current filter
-        ' boxes.
+        ' The totals filter on the dates and filter boxes as they stood at the last Show.
         mQuery += "a.entrydate between '" & Format(mdatefm, sDtQuery) & "' and '" & Format(mdateto, sDtQuery) & "' "
-        If Len(Trim(mrno.Text)) Then
-            mQuery += "and a.mrno=" & Val(mrno.Text) & " "
+        If Len(Trim(mmrno)) Then
+            mQuery += "and a.mrno=" & Val(mmrno) & " "
         End If
-        If Len(Trim(drname.Text)) Then
-            mQuery += "and a.drname like '%" & Replace(Trim(drname.Text), "'", "''") & "%' "
+        If Len(Trim(mdrname)) Then
+            mQuery += "and a.drname like '%" & Replace(Trim(mdrname), "'", "''") & "%' "
 
         End If
-        If Len(Trim(staffshift.Text)) <= 0 Then
+        If Len(Trim(mstaffshift)) <= 0 Then
         Else
-            mQuery += "and a.staffshift like '%" & Replace(Trim(staffshift.Text), "'", "''") & "%' "
+            mQuery += "and a.staffshift like '%" & Replace(Trim(mstaffshift), "'", "''") & "%' "
         End If
         For i As Integer = 0 To dTable.Rows.Count - 1
             mQuery += "union all "
@@ -488,15 +492,15 @@ Public Class HMViewRecD
             mQuery += "from HMRecMast a left join hmrectran b on b.receiptno=a.receiptno "
             mQuery += "where (a.iscancel is null or a.iscancel<=0) and "
             mQuery += "a.entrydate between '" & Format(mdatefm, sDtQuery) & "' and '" & Format(mdateto, sDtQuery) & "' "
-            If Len(Trim(mrno.Text)) Then
-                mQuery += "and a.mrno=" & Val(mrno.Text) & " "
+            If Len(Trim(mmrno)) Then
+                mQuery += "and a.mrno=" & Val(mmrno) & " "
             End If
-            If Len(Trim(drname.Text)) Then
-                mQuery += "and a.drname like '%" & Replace(Trim(drname.Text), "'", "''") & "%' "
+            If Len(Trim(mdrname)) Then
+                mQuery += "and a.drname like '%" & Replace(Trim(mdrname), "'", "''") & "%' "
             End If
-            If Len(Trim(staffshift.Text)) <= 0 Then
+            If Len(Trim(mstaffshift)) <= 0 Then
             Else
-                mQuery += "and a.staffshift like '%" & Replace(Trim(staffshift.Text), "'", "''") & "%' "
+                mQuery += "and a.staffshift like '%" & Replace(Trim(mstaffshift), "'", "''") & "%' "
             End If
 
             mQuery += "and b.trantype='TESTS' and b.trancode=" & Val(dTable.Rows(i).Item("servcode")) & " "

@@ -60,6 +60,9 @@ Public Class HMViewRecDTests
                     Assert.True(Tool("cmdPrvw").Enabled)
                     Assert.Equal("2026-12-01", IO.File.ReadAllText(IO.Path.Combine(sStartupPath, "parameters", "datefm.txt")))
                     Assert.Equal("2026-12-02", IO.File.ReadAllText(IO.Path.Combine(sStartupPath, "parameters", "dateto.txt")))
+                    SetPeriod(#12/3/2026#, #12/3/2026#)
+                    ClickTool("cmdShowReport")
+                    Assert.Equal("", Ctl(Of TextBox)("tdues").Text)
                 End Sub)
     End Sub
 
@@ -114,6 +117,7 @@ Public Class HMViewRecDTests
         RunForm(Sub() SetPeriod(#12/1/2026#, #12/2/2026#),
                 Sub() Ctl(Of ComboBox)("drname").Text = "Sara",
                 Sub() ClickTool("cmdShowReport"),
+                Sub() Ctl(Of ComboBox)("drname").Text = "",
                 Sub() sHtml = GetType(HMViewRecD).GetMethod("ConvertToHtmlFile", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, Nothing),
                 Sub() ClickTool("cmdPrvw"),
                 Sub()
