@@ -44,7 +44,7 @@ Public Class HMViewRecD
         End Select
     End Function
 
-    Private Sub GLTranlist_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub HMViewRecD_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Keeps the Load body to a single run per form instance.
         If ActiInit > 0 Then Exit Sub
         ActiInit = 1
@@ -308,7 +308,7 @@ Public Class HMViewRecD
 
     End Sub
 
-    Private Sub GLTranlist_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub HMViewRecD_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -333,13 +333,13 @@ Public Class HMViewRecD
         staffshift.Text = ""
     End Sub
 
-    Private Sub h_patcode_Click(ByVal sender As Object, ByVal e As EventArgs) Handles h_mrno.Click
+    Private Sub h_mrno_Click(ByVal sender As Object, ByVal e As EventArgs) Handles h_mrno.Click
         ' F2 or the ">" button opens the MR number lookup. Its result replaces the typed text.
         mrno.Text = HelpShow("mrno", Me.Name, mrno.Text, "mrno", "")
         mrno.Focus()
     End Sub
 
-    Private Sub patcode_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles mrno.KeyDown
+    Private Sub mrno_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles mrno.KeyDown
         If e.KeyCode <> Keys.F2 Then Exit Sub
         mrno.Text = HelpShow("mrno", Me.Name, mrno.Text, "mrno", "")
         mrno.Focus()
