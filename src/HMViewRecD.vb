@@ -27,7 +27,7 @@ Public Class HMViewRecD
         Dim keyPressed As Keys = CType(msg.WParam.ToInt32(), Keys)
         Select Case keyPressed
             Case Keys.Enter
-                Dim ControlName As String = Me.ActiveControl.GetType().Name.Trim().ToString().ToUpper()
+                Dim ControlName As String = Me.ActiveControl.GetType().Name.Trim().ToUpper()
                 ' Enter moves focus like Tab in text boxes, combo boxes and date pickers. Other
                 ' controls keep normal Enter handling.
                 If ControlName = "TextBox".ToUpper() Then
@@ -350,7 +350,6 @@ Public Class HMViewRecD
     ''' grand-total row comes from a fresh query.
     ''' </summary>
     Private Function ConvertToHtmlFile() As String
-        Dim strHtml As String = ""
         Dim dTable As DataTable
         Dim dtTran As DataTable
 
@@ -561,8 +560,7 @@ Public Class HMViewRecD
         html.Append("</p>")
         html.Append("</body>")
         html.Append("</html>")
-        strHtml = html.ToString()
-        Return strHtml
+        Return html.ToString()
     End Function
 
     Private Sub datefm_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles datefm.ValueChanged
