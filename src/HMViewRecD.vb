@@ -294,13 +294,13 @@ Public Class HMViewRecD
                 MsgBox("Data not exist for selected criteria", MsgBoxStyle.OkOnly)
             Else
                 Me.Cursor = Cursors.Default
-                Dim strInputCode As String = ""
-                strInputCode = ConvertToHtmlFile()
+                Dim strHtml As String = ""
+                strHtml = ConvertToHtml()
                 'Show the HTML report
                 Me.Cursor = Cursors.Default
                 Dim newFrmIE As New ShowHTMLRpt
                 With newFrmIE
-                    .WebBrowser1.DocumentText = strInputCode
+                    .WebBrowser1.DocumentText = strHtml
                     .ShowDialog()
                 End With
             End If
@@ -349,7 +349,7 @@ Public Class HMViewRecD
     ''' Produces the printable page. The detail rows are copied from the grid as shown, and a single
     ''' grand-total row comes from a fresh query.
     ''' </summary>
-    Private Function ConvertToHtmlFile() As String
+    Private Function ConvertToHtml() As String
         Dim dTable As DataTable
         Dim dtTran As DataTable
 

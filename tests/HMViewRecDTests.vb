@@ -118,7 +118,7 @@ Public Class HMViewRecDTests
                 Sub() Ctl(Of ComboBox)("drname").Text = "Sara",
                 Sub() ClickTool("cmdShowReport"),
                 Sub() Ctl(Of ComboBox)("drname").Text = "",
-                Sub() sHtml = GetType(HMViewRecD).GetMethod("ConvertToHtmlFile", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, Nothing),
+                Sub() sHtml = GetType(HMViewRecD).GetMethod("ConvertToHtml", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, Nothing),
                 Sub() ClickTool("cmdPrvw"),
                 Sub()
                     Dim rpt As Form = OpenForm(GetType(ShowHTMLRpt))
